@@ -1,0 +1,38 @@
+Namespace My
+
+    Partial Friend NotInheritable Class MySettings
+        Inherits Global.System.Configuration.ApplicationSettingsBase
+
+        Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
+
+        Public Shared ReadOnly Property [Default]() As MySettings
+            Get
+                Return defaultInstance
+            End Get
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://updates.example/downloads/")>
+        Public Property DownloadFolder() As String
+            Get
+                Return CType(Me("DownloadFolder"), String)
+            End Get
+            Set(value As String)
+                Me("DownloadFolder") = value
+            End Set
+        End Property
+
+    End Class
+
+    <Global.Microsoft.VisualBasic.HideModuleName()>
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.projAutoStartStop.My.MySettings
+            Get
+                Return Global.projAutoStartStop.My.MySettings.Default
+            End Get
+        End Property
+
+    End Module
+
+End Namespace
