@@ -201,8 +201,10 @@ Public Class dlgEditStartStopList
             'IF THE INDEX TO THIS OBJECT IS NOT FOUND THEN USE THE TEMPORARY OBJECT
             EditObject = tmpObject
         Else
-            'RESTORE FROM THE LIST FOR EDITING
-            EditObject = lclStartStopList.Item(EditIndex)
+            'EDIT A COPY OF THE PAIR, SO THAT ONLY SAVE EDIT CHANGES THE LIST
+            With lclStartStopList.Item(EditIndex)
+                EditObject = New StartStopObject(.TriggerProcessName, .TargetExecutable, .StartWithTrigger, .CloseWithTrigger)
+            End With
         End If
 
         'DISPLAY THE VALUES OF EditObject TO THE USER

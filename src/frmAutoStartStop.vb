@@ -68,6 +68,7 @@ Public Class frmAutoStartStop
 
         'Set show display menu
         mnuShowDisplay.Checked = ShowDisplay
+        mnuAlwaysOnTop.Checked = AlwaysOnTop
 
         'Show/hide display
         Visible = ShowDisplay
@@ -205,6 +206,7 @@ Public Class frmAutoStartStop
 
     Private Sub mnuAlwaysOnTop_CheckedChanged(sender As Object, e As EventArgs) Handles mnuAlwaysOnTop.CheckedChanged
         AlwaysOnTop = mnuAlwaysOnTop.Checked
+        TopMost = mnuAlwaysOnTop.Checked
 
     End Sub
 

@@ -8,7 +8,7 @@ Module modCheckVersion
         Dim AppUrl As String
         Dim VerFile, SetupFile As String
 
-        AppUrl = "http://updates.example/downloads/" & modCommon.MyName & "/"
+        AppUrl = My.Settings.DownloadFolder & modCommon.MyName & "/"
         VerFile = modCommon.MyName & ".txt"
         SetupFile = modCommon.MyName & "Setup.exe"
 

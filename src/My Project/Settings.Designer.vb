@@ -11,15 +11,12 @@ Namespace My
             End Get
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("http://updates.example/downloads/")>
-        Public Property DownloadFolder() As String
+        Public ReadOnly Property DownloadFolder() As String
             Get
                 Return CType(Me("DownloadFolder"), String)
             End Get
-            Set(value As String)
-                Me("DownloadFolder") = value
-            End Set
         End Property
 
     End Class
