@@ -1,0 +1,145 @@
+Imports Microsoft.Win32
+
+''' <summary>The panel as the program starts it: its list, its latches, its menu and its place.</summary>
+Public Class MainFormTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseAll()
+    End Sub
+
+    Private Shared Function Started(ParamArray Lines() As String) As frmAutoStartStop
+        UseList(Lines)
+        Return Shown()
+    End Function
+
+    Private Shared Function Shown() As frmAutoStartStop
+        Dim frm As New frmAutoStartStop
+        frm.Show()
+        Return frm
+    End Function
+
+    Private Shared Function Stored(Name As String) As String
+        Return CStr(Registry.CurrentUser.OpenSubKey($"Software\{MyTrademark}\{MyName}").GetValue(Name))
+    End Function
+
+    Private Shared Sub Mouse(Target As Control, EventName As String, X As Integer, Y As Integer)
+        GetType(Control).GetMethod("OnMouse" & EventName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(Target, {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
+    End Sub
+
+    ''' <summary>Copies a native program to a new folder as Name.exe and returns its backslash path.</summary>
+    Private Shared Function ProgramCopy(Source As String, Name As String) As String
+        Dim Folder As String = Path.Combine(WorkFolder, Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Folder)
+        File.Copy(Source, Path.Combine(Folder, Name & ".exe"))
+        Return Path.Combine(Folder, Name & ".exe").Replace("/", "\")
+    End Function
+
+    <Fact>
+    Public Sub Start_LoadsTheListAndBuildsOneRowOfLabelsAPair()
+        Dim frm As frmAutoStartStop = Started(Header, "alpha,\apps\first.exe", "beta,\apps\second.exe,True,True")
+
+        Assert.Equal("beta", frm.Controls("lblTrigger1").Text)
+        Assert.Equal("second", frm.Controls("lblTarget1").Text)
+        Assert.Equal(2 * frm.Controls("lblTrigger0").Height + 2, frm.Height)
+        Assert.True(frm.tmrMain.Enabled)
+        Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is AboutDonate)
+    End Sub
+
+    <Fact>
+    Public Sub Trigger_StartsItsTargetAndClosesItWhenItEnds()
+        Dim Target As String = ProgramCopy("/usr/bin/xeyes", "asstarget")
+        Dim Trigger As String = ProgramCopy("/bin/sleep", "asstrigger")
+        Dim frm As frmAutoStartStop = Started(Header, $"asstrigger,{Target},True,True")
+        Dim TargetRuns As Func(Of Boolean) = Function() Process.GetProcessesByName("asstarget").Length > 0
+
+        Assert.False(TargetRuns())
+        Using TriggerRun As Process = Process.Start(Trigger.Replace("\", "/"), "3")
+            Assert.True(WaitFor(TargetRuns))
+            Assert.True(WaitFor(Function() frm.Controls("lblTarget0").BackColor = Color.PaleGreen))
+            Assert.Equal(Color.PaleGreen, frm.Controls("lblTrigger0").BackColor)
+        End Using
+        Assert.True(WaitFor(Function() Not TargetRuns()))
+        Assert.True(WaitFor(Function() frm.Controls("lblTarget0").BackColor = Color.Pink))
+    End Sub
+
+    <Fact>
+    Public Sub Drag_KeepsThePanelOnScreenAndTheNextStartRestoresItsPlace()
+        UseList(Header, "alpha,\apps\first.exe")
+        Registry.CurrentUser.CreateSubKey($"Software\{MyTrademark}\{MyName}").SetValue("DisplayPosition", "100,300")
+        Dim frm As frmAutoStartStop = Shown()
+        Dim Area As Rectangle = Screen.FromControl(frm).WorkingArea
+        Assert.Equal(New Point(100, 300), frm.Location)
+
+        Mouse(frm.Controls("lblTarget0"), "Down", 5, 5)
+        Mouse(frm.Controls("lblTarget0"), "Move", 205, -5000)
+        Mouse(frm.Controls("lblTarget0"), "Up", 205, -5000)
+
+        Dim Place As Point = frm.Location
+        Assert.Equal(Area.Top, Place.Y)
+        Assert.True(Area.Contains(frm.Bounds))
+        Assert.Equal(Place.ToString, Stored("DisplayPosition"))
+        frm.Close()
+        Assert.Equal(Place, Shown().Location)
+    End Sub
+
+    <Fact>
+    Public Sub ShowDisplay_HidesThePanelAndIsStored()
+        Dim frm As frmAutoStartStop = Started(Header, "alpha,\apps\first.exe")
+
+        frm.mnuShowDisplay.PerformClick()
+
+        Assert.True(WaitFor(Function() Not frm.Visible))
+        Assert.Equal("False", Stored("ShowDisplay"))
+        Assert.False(frm.mnuAlwaysOnTop.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub AlwaysOnTop_ComesBackCheckedAndSetsTheTopMostPanel()
+        UseList(Header, "alpha,\apps\first.exe")
+        Registry.CurrentUser.CreateSubKey($"Software\{MyTrademark}\{MyName}").SetValue("AlwaysOnTop", "False")
+        Dim frm As frmAutoStartStop = Shown()
+        Assert.False(frm.mnuAlwaysOnTop.Checked)
+        Assert.False(frm.TopMost)
+
+        frm.mnuAlwaysOnTop.PerformClick()
+
+        Assert.True(frm.TopMost)
+        Assert.Equal("True", Stored("AlwaysOnTop"))
+        frm.Close()
+        Assert.True(Shown().mnuAlwaysOnTop.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub About_ShowsTheAboutBoxUntilOK()
+        Dim frm As frmAutoStartStop = Started(Header, "alpha,\apps\first.exe")
+        AnswerWhenOpen("OK", "AboutDonate")
+
+        frm.mnuAbout.PerformClick()
+
+        Assert.Equal("About AutoStartStop", Answered.Last)
+    End Sub
+
+    <Fact>
+    Public Sub Help_FindsTheGuideBesideTheProgramAndNamesAMissingOne()
+        Dim frm As frmAutoStartStop = Started(Header, "alpha,\apps\first.exe")
+
+        Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(File.ReadAllBytes(MyPath & MyName & ".pdf"), 0, 4))
+        AnswerWhenOpen("OK")
+        DisplayDocument(MyPath & "missing.pdf", "AutoStartStop User Guide")
+        Assert.Equal("AutoStartStop User Guide", Answered.Last)
+    End Sub
+
+    <Fact>
+    Public Sub Close_SavesThePlaceAndEnds()
+        Dim frm As frmAutoStartStop = Started(Header, "alpha,\apps\first.exe")
+        frm.Location = New Point(40, 30)
+
+        frm.mnuExit.PerformClick()
+
+        Assert.True(frm.IsDisposed)
+        Assert.Equal("{X=40,Y=30}", Stored("DisplayPosition"))
+    End Sub
+
+End Class
