@@ -118,7 +118,6 @@ Partial Class dlgEditStartStopList
         '
         'btnSaveChanges
         '
-        Me.btnSaveChanges.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnSaveChanges.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnSaveChanges.Location = New System.Drawing.Point(0, 178)
         Me.btnSaveChanges.Name = "btnSaveChanges"
@@ -129,7 +128,6 @@ Partial Class dlgEditStartStopList
         '
         'btnDiscardChanges
         '
-        Me.btnDiscardChanges.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnDiscardChanges.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnDiscardChanges.Location = New System.Drawing.Point(410, 178)
         Me.btnDiscardChanges.Name = "btnDiscardChanges"

@@ -166,7 +166,6 @@ Public Class dlgEditStartStopList
         ' When the list is empty, FormClosing can still replace this Cancel with None (on Retry)
         ' or Abort.
         DialogResult = DialogResult.Cancel
-        Me.Close()
 
     End Sub
 

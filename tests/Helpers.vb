@@ -45,13 +45,14 @@ Friend Module Helpers
 
     ''' <summary>Shows the dialog modally and runs the steps once it is on screen.</summary>
     Friend Function RunDialog(dlg As Form, Steps As Action) As DialogResult
-        Dim OnShown As EventHandler = Sub() Steps()
-        AddHandler dlg.Shown, OnShown
-        Try
-            Return dlg.ShowDialog()
-        Finally
-            RemoveHandler dlg.Shown, OnShown
-        End Try
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick,
+            Sub()
+                tmr.Dispose()
+                Steps()
+            End Sub
+        tmr.Start()
+        Return dlg.ShowDialog()
     End Function
 
     ''' <summary>Lets the forms run until the condition holds, for at most the seconds given.</summary>
