@@ -8,6 +8,11 @@ Public Class EditDialogTests
         CloseAll()
     End Sub
 
+    Private Shared Sub Listed(ParamArray Lines() As String)
+        UseList(Lines)
+        LoadStartStopList()
+    End Sub
+
     Private Sub SelectPair(Trigger As String, Target As String)
         dlg.lstStartStopList.SelectedItem = Trigger & StartStopObject.DISPLAY_STRING_DELIMITER & Target
         ' Edit and Delete turn on at the dialog's next tick
@@ -21,7 +26,7 @@ Public Class EditDialogTests
 
     <Fact>
     Public Sub EmptyList_RetryKeepsTheDialogAndCancelEndsInAbort()
-        UseList()
+        Listed()
         Dim StillOpen As Boolean
 
         Dim Result As DialogResult = RunDialog(dlg,
@@ -39,7 +44,7 @@ Public Class EditDialogTests
 
     <Fact>
     Public Sub AddEditDeleteAndSave_WriteTheListFileAndTheSharedList()
-        UseList(Header, "alpha,\apps\first.exe")
+        Listed(Header, "alpha,\apps\first.exe")
 
         Dim Result As DialogResult = RunDialog(dlg,
             Sub()
@@ -70,7 +75,7 @@ Public Class EditDialogTests
 
     <Fact>
     Public Sub DiscardedEdit_LeavesThePairAsItWas()
-        UseList(Header, "alpha,\apps\first.exe,True,False")
+        Listed(Header, "alpha,\apps\first.exe,True,False")
         Dim Shared0 As StartStopObject = StartStopList(0)
         Dim TriggerWhileEditing As String = ""
 
@@ -93,7 +98,7 @@ Public Class EditDialogTests
 
     <Fact>
     Public Sub DiscardChanges_KeepsTheFileAndTheSharedList()
-        UseList(Header, "alpha,\apps\first.exe")
+        Listed(Header, "alpha,\apps\first.exe")
 
         Dim Result As DialogResult = RunDialog(dlg,
             Sub()

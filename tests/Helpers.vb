@@ -19,11 +19,10 @@ Friend Module Helpers
         File.Delete(StartStopListFileName)
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree($"Software\{MyTrademark}\{MyName}", False)
         If Lines.Length > 0 Then File.WriteAllLines(StartStopListFileName, Lines)
-        LoadStartStopList()
     End Sub
 
     ''' <summary>Clicks the button with this text on the next form of this type that opens.</summary>
-    Friend Sub AnswerWhenOpen(Answer As String, Optional FormType As String = "MessageBoxForm")
+    Friend Function AnswerWhenOpen(Answer As String, Optional FormType As String = "MessageBoxForm") As Timer
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick,
             Sub()
@@ -37,7 +36,8 @@ Friend Module Helpers
                 Next
             End Sub
         tmr.Start()
-    End Sub
+        Return tmr
+    End Function
 
     Friend Function AllControls(Parent As Control) As IEnumerable(Of Control)
         Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) AllControls(c).Prepend(c))
