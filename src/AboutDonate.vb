@@ -37,7 +37,7 @@ Public Class AboutDonate
     End Sub
 
     Private Sub OpenWeb(sender As Object, e As LinkLabelLinkClickedEventArgs)
-        Process.Start(WebAddress)
+        OpenWithSystem(WebAddress)
     End Sub
 
 End Class

@@ -436,6 +436,7 @@ Public Class dlgEditStartStopList
         Else
             'WE ARE IN LIST SELECT MODE
             pnlTitle.BackColor = Color.CornflowerBlue
+            lblTitle.Text = "Edit Start/Stop List"
 
             Me.ClientSize = New Size(
                                     pnlList.Width + 2 * Border,

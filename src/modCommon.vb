@@ -77,11 +77,20 @@ Friend Module modCommon
     End Sub
 
     Friend Sub DisplayDocument(FileName As String, Title As String)
-        ' Open the document with the system's viewer
         If File.Exists(FileName) Then
-            Process.Start(FileName)
+            OpenWithSystem(FileName)
         Else
             MsgBox($"The {Title} was not found:" & vbCrLf & FileName, MsgBoxStyle.Exclamation, Title)
+        End If
+    End Sub
+
+    Friend Sub OpenWithSystem(Target As String)
+        ' Open a document or web address with the system's viewer. Mono cannot shell-open them on
+        ' Linux, so there xdg-open is asked.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start("xdg-open", $"""{Target}""")
+        Else
+            Process.Start(Target)
         End If
     End Sub
 

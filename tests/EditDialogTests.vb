@@ -67,6 +67,7 @@ Public Class EditDialogTests
             End Sub)
 
         Assert.Equal(DialogResult.OK, Result)
+        Assert.Equal("Edit Start/Stop List", dlg.lblTitle.Text)
         Assert.Equal({Header, "alpha,\apps\changed.exe,False,False", "beta,\apps\second.exe,True,True"},
                      File.ReadAllLines(StartStopListFileName))
         Assert.Equal({"alpha", "beta"}, StartStopList.Select(Function(p) p.TriggerProcessName))
