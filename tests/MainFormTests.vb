@@ -1,5 +1,3 @@
-Imports Microsoft.Win32
-
 ''' <summary>The panel as the program starts it: its list, its latches, its menu and its place.</summary>
 Public Class MainFormTests
     Implements IDisposable
@@ -10,6 +8,13 @@ Public Class MainFormTests
 
     Private Shared Function Started(ParamArray Lines() As String) As frmAutoStartStop
         UseList(Lines)
+        Return Shown()
+    End Function
+
+    ''' <summary>Starts the panel with one pair after storing this value in its registry key.</summary>
+    Private Shared Function StartedWithStored(Name As String, Value As String) As frmAutoStartStop
+        UseList(Header, "alpha,\apps\first.exe")
+        Registry.CurrentUser.CreateSubKey($"Software\{MyTrademark}\{MyName}").SetValue(Name, Value)
         Return Shown()
     End Function
 
@@ -66,9 +71,7 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub Drag_KeepsThePanelOnScreenAndTheNextStartRestoresItsPlace()
-        UseList(Header, "alpha,\apps\first.exe")
-        Registry.CurrentUser.CreateSubKey($"Software\{MyTrademark}\{MyName}").SetValue("DisplayPosition", "100,300")
-        Dim frm As frmAutoStartStop = Shown()
+        Dim frm As frmAutoStartStop = StartedWithStored("DisplayPosition", "100,300")
         Dim Area As Rectangle = Screen.FromControl(frm).WorkingArea
         Assert.Equal(New Point(100, 300), frm.Location)
 
@@ -97,9 +100,7 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub AlwaysOnTop_ComesBackCheckedAndSetsTheTopMostPanel()
-        UseList(Header, "alpha,\apps\first.exe")
-        Registry.CurrentUser.CreateSubKey($"Software\{MyTrademark}\{MyName}").SetValue("AlwaysOnTop", "False")
-        Dim frm As frmAutoStartStop = Shown()
+        Dim frm As frmAutoStartStop = StartedWithStored("AlwaysOnTop", "False")
         Assert.False(frm.mnuAlwaysOnTop.Checked)
         Assert.False(frm.TopMost)
 
