@@ -17,7 +17,7 @@ Friend Module Helpers
         My.Settings("DownloadFolder") = "http://127.0.0.1:9/downloads/"
         InitializeProgramInfo(2, "W0XYZ")
         File.Delete(StartStopListFileName)
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree($"Software\{MyTrademark}\{MyName}", False)
+        Registry.CurrentUser.DeleteSubKeyTree($"Software\{MyTrademark}\{MyName}", False)
         If Lines.Length > 0 Then File.WriteAllLines(StartStopListFileName, Lines)
     End Sub
 
