@@ -117,7 +117,6 @@ Partial Class frmAutoStartStop
         Me.Margin = New System.Windows.Forms.Padding(4)
         Me.MaximizeBox = False
         Me.Name = "frmAutoStartStop"
-        Me.ShowIcon = False
         Me.ShowInTaskbar = False
         Me.TransparencyKey = System.Drawing.Color.Violet
         Me.mnuSystemTray.ResumeLayout(False)

@@ -48,6 +48,7 @@ Public Class MainFormTests
         Assert.Equal("beta", frm.Controls("lblTrigger1").Text)
         Assert.Equal("second", frm.Controls("lblTarget1").Text)
         Assert.Equal(2 * frm.Controls("lblTrigger0").Height + 2, frm.Height)
+        Assert.True(frm.ClientRectangle.Contains(frm.Controls("lblTarget1").Bounds))
         Assert.True(frm.tmrMain.Enabled)
         Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is AboutDonate)
     End Sub
