@@ -20,6 +20,7 @@ Public Class frmAutoStartStop
     Private Sub frmAutoStartStop_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         ' Saves the position on close, including a close from the tray menu.
         DisplayPosition = Location
+        iconSystemTray.Visible = False
 
     End Sub
 

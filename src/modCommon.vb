@@ -96,6 +96,7 @@ Friend Module modCommon
 
     Friend Sub ExitProgram(SaveSettings As Boolean)
         If SaveSettings Then My.Settings.Save()
+        frmAutoStartStop.iconSystemTray.Visible = False
         End
     End Sub
 

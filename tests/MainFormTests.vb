@@ -141,6 +141,7 @@ Public Class MainFormTests
         frm.mnuExit.PerformClick()
 
         Assert.True(frm.IsDisposed)
+        Assert.False(frm.iconSystemTray.Visible)
         Assert.Equal("{X=40,Y=30}", Stored("DisplayPosition"))
     End Sub
 
