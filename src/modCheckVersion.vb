@@ -41,8 +41,7 @@ Module modCheckVersion
                     MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, msgCaption) = MsgBoxResult.Yes Then
                     My.Computer.Network.DownloadFile(AppUrl & SetupFile, modCommon.MyDataPath & SetupFile, "", "", True, 500, True)
                     Process.Start(modCommon.MyDataPath & SetupFile)
-                    frmAutoStartStop.iconSystemTray.Visible = False
-                    End
+                    ExitProgram(False)
                 End If
             End If
             Return True
