@@ -150,18 +150,18 @@ Public Class StartStopObject
     Public Function TargetProcessName() As String
         Dim strTemp As String = TargetExecutable
         If strTemp.Length > 0 Then
-            ' Only text with a backslash followed later by a dot is stripped. Anything else is
-            ' returned unchanged as the process name.
-            If strTemp Like "*\*.*" Then        ' the path could be regular text or wildcards
+            ' Only a name with a dot after its last backslash, if any, is stripped. Anything else
+            ' (no dot, or dots in folder names alone) is returned unchanged as the process name.
+            If InStrRev(strTemp, ".") > InStrRev(strTemp, "\") Then
                 ' strip out path
                 strTemp = TargetExecutable
-                ' Strips the folder and everything from the first dot, because GetProcessesByName
-                ' wants a bare name. For "C:\Apps\tool.exe", InStrRev returns 8, so Mid starts at
-                ' 9 and gives "tool.exe". The dot is at 5, so the first 4 characters give "tool".
-                ' "my.app.exe" becomes "my".
+                ' Strips the folder, if any, and the extension from the last dot, because
+                ' GetProcessesByName wants a bare name. For "C:\Apps\tool.exe", InStrRev returns 8,
+                ' so Mid starts at 9 and gives "tool.exe". The last dot is at 5, so the first 4
+                ' characters give "tool". "my.app.exe" becomes "my.app".
                 Dim intPos As Integer = InStrRev(strTemp, "\") + 1
                 strTemp = Mid(TargetExecutable, intPos)
-                intPos = InStr(strTemp, ".") - 1
+                intPos = InStrRev(strTemp, ".") - 1
                 strTemp = Mid(strTemp, 1, intPos)
 
             End If
