@@ -89,7 +89,8 @@ Public Class frmAutoStartStop
         Select Case e.Button
             Case MouseButtons.Left
                 Capture = True
-                m_DragStart = e.Location
+                ' The press point in the panel's own coordinates, whichever label was pressed.
+                m_DragStart = PointToClient(DirectCast(sender, Control).PointToScreen(e.Location))
                 m_Dragging = True
             Case MouseButtons.Right
         End Select
@@ -99,9 +100,11 @@ Public Class frmAutoStartStop
     Private Sub Me_MouseMove(sender As Object, e As MouseEventArgs) Handles MyBase.MouseMove
         'If dragging, move form
         If m_Dragging Then
-            ' Moves the form by the offset from the press point. A press at (10,5) with the mouse
-            ' now at (14,5) moves the panel 4 px right.
-            Location += New Size(e.Location.X - m_DragStart.X, e.Location.Y - m_DragStart.Y)
+            ' Moves the form by the offset from the press point, both in the panel's coordinates,
+            ' as the panel or a label may report the move. A press at (10,5) with the mouse now at
+            ' (14,5) moves the panel 4 px right.
+            Dim ptMouse As Point = PointToClient(DirectCast(sender, Control).PointToScreen(e.Location))
+            Location += New Size(ptMouse.X - m_DragStart.X, ptMouse.Y - m_DragStart.Y)
             Application.DoEvents()
         End If
 
@@ -300,12 +303,14 @@ Public Class frmAutoStartStop
 
     Private Property ShowDisplay As Boolean
         Get
-            Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\" & MyTrademark & "\" & MyName, False)
-            If IsNothing(key) Then
-                Return True
-            Else
-                Return Boolean.Parse(CType(key.GetValue("ShowDisplay", True.ToString), String))
-            End If
+            ' Read on every tick, so the key is closed each time.
+            Using key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\" & MyTrademark & "\" & MyName, False)
+                If IsNothing(key) Then
+                    Return True
+                Else
+                    Return Boolean.Parse(CType(key.GetValue("ShowDisplay", True.ToString), String))
+                End If
+            End Using
 
         End Get
         Set(value As Boolean)
@@ -345,6 +350,11 @@ Public Class frmAutoStartStop
         szDsp = New Size(nColWid, nRowHt)
 
         'Clear/resize
+        ' The old labels and their font are disposed, so a rebuild frees their handles.
+        For i = Controls.Count - 1 To 0 Step -1
+            Controls(i).Font.Dispose()
+            Controls(i).Dispose()
+        Next
         Controls.Clear()
         ' Rows are stacked with a 1 px margin on each side. Three rows of 16 px give a height of
         ' 50, and two 64 px columns give a width of 130. With an empty list this gives 2 by 10.
