@@ -117,6 +117,7 @@ Public Class dlgEditStartStopList
 
         ' Cancelling the file dialog has already cleared any target typed before.
         Me.TopMost = SaveTopMost
+        FSLDlg.Dispose()
 
     End Sub
 
@@ -261,15 +262,14 @@ Public Class dlgEditStartStopList
             ' match.
             StartStopList.AddRange(lclStartStopList)
 
+            ' Only a saved list closes the dialog. After a failure it stays open with the edits,
+            ' for another try or Discard.
+            Me.DialogResult = DialogResult.OK
         Else
             MsgBox("Error saving start list!" & vbCrLf & vbCrLf &
                    "ERROR:  " & ErrMsg,
                        MsgBoxStyle.Exclamation, "FILE SAVE ERROR")
         End If
-
-        ' This runs whether or not the save succeeded, so the dialog closes either way. After a
-        ' failure the shared list keeps its old contents.
-        Me.DialogResult = DialogResult.OK
 
     End Sub
 
@@ -471,14 +471,14 @@ Public Class dlgEditStartStopList
                 End If
             Next
 
+            'SAVE NEW LIST TO DISK, BESIDE THE OLD ONE UNTIL IT IS WHOLE
+            File.WriteAllLines(StartStopListFileName & ".tmp", StringList.ToArray)
+
             'IF THE START/STOP FILE ALREADY EXISTS, DELETE IT
             If File.Exists(StartStopListFileName) Then
-                ' From this delete until the write finishes, no list file exists on disk.
                 File.Delete(StartStopListFileName)
             End If
-
-            'SAVE NEW LIST TO DISK
-            File.WriteAllLines(StartStopListFileName, StringList.ToArray)
+            File.Move(StartStopListFileName & ".tmp", StartStopListFileName)
 
             'SUCCESSFUL
             Return True
