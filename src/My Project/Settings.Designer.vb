@@ -12,7 +12,7 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
-         Global.System.Configuration.DefaultSettingValueAttribute("http://updates.example/downloads/")>
+         Global.System.Configuration.DefaultSettingValueAttribute("https://updates.example/downloads/")>
         Public ReadOnly Property DownloadFolder() As String
             Get
                 Return CType(Me("DownloadFolder"), String)
