@@ -43,8 +43,10 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub Start_LoadsTheListAndBuildsOneRowOfLabelsAPair()
-        Dim frm As frmAutoStartStop = Started(Header, "alpha,\apps\first.exe", "beta,\apps\second.exe,True,True")
+        Dim frm As frmAutoStartStop = Started(Header, "alpha,\apps\.local\first", "beta,\apps\second.exe,True,True")
 
+        ' A dot in a folder name alone leaves the name as it is
+        Assert.Equal("\apps\.local\first", frm.Controls("lblTarget0").Text)
         Assert.Equal("beta", frm.Controls("lblTrigger1").Text)
         Assert.Equal("second", frm.Controls("lblTarget1").Text)
         Assert.Equal(2 * frm.Controls("lblTrigger0").Height + 2, frm.Height)
@@ -55,10 +57,11 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub Trigger_StartsItsTargetAndClosesItWhenItEnds()
-        Dim Target As String = ProgramCopy("/usr/bin/xeyes", "asstarget")
+        ' A dotted name, which the panel must cut at its last dot only
+        Dim Target As String = ProgramCopy("/usr/bin/xeyes", "ass.target")
         Dim Trigger As String = ProgramCopy("/bin/sleep", "asstrigger")
         Dim frm As frmAutoStartStop = Started(Header, $"asstrigger,{Target},True,True")
-        Dim TargetRuns As Func(Of Boolean) = Function() Process.GetProcessesByName("asstarget").Length > 0
+        Dim TargetRuns As Func(Of Boolean) = Function() Process.GetProcessesByName("ass.target").Length > 0
 
         Assert.False(TargetRuns())
         Using TriggerRun As Process = Process.Start(Trigger.Replace("\", "/"), "3")
@@ -76,9 +79,15 @@ Public Class MainFormTests
         Dim Area As Rectangle = Screen.FromControl(frm).WorkingArea
         Assert.Equal(New Point(100, 300), frm.Location)
 
-        Mouse(frm.Controls("lblTarget0"), "Down", 5, 5)
-        Mouse(frm.Controls("lblTarget0"), "Move", 205, -5000)
-        Mouse(frm.Controls("lblTarget0"), "Up", 205, -5000)
+        Dim Label As Control = frm.Controls("lblTarget0")
+        ' Lets the panel's window reach its place, as the screen coordinates come from it
+        Application.DoEvents()
+        Mouse(Label, "Down", 5, 5)
+        ' The panel takes the capture, so the moves come to it in its own coordinates
+        Mouse(frm, "Move", Label.Left + 25, Label.Top + 15)
+        Assert.Equal(New Point(120, 310), frm.Location)
+        Mouse(frm, "Move", Label.Left + 205, -5000)
+        Mouse(frm, "Up", Label.Left + 205, -5000)
 
         Dim Place As Point = frm.Location
         Assert.Equal(Area.Top, Place.Y)

@@ -55,6 +55,8 @@ Public Class VersionTests
 
         Assert.True(Checked("v" & MyVersion & ".1", ""))
         Assert.Equal("NEW VERSION AVAILABLE!", Answered.Last)
+        ' Out of the tests, the setup that it runs comes over HTTPS
+        Assert.StartsWith("https://", CStr(My.Settings.Properties("DownloadFolder").DefaultValue))
     End Sub
 
     <Fact>
