@@ -80,7 +80,7 @@ Public Class MainFormTests
         Assert.Equal(New Point(100, 300), frm.Location)
 
         Dim Label As Control = frm.Controls("lblTarget0")
-        ' Lets the panel's window reach its place, as the screen coordinates come from it
+        ' Lets the new window's own pending events run before the drag begins
         Application.DoEvents()
         Mouse(Label, "Down", 5, 5)
         ' The panel takes the capture, so the moves come to it in its own coordinates
