@@ -100,10 +100,11 @@ Public Class frmAutoStartStop
     Private Sub Me_MouseMove(sender As Object, e As MouseEventArgs) Handles MyBase.MouseMove
         'If dragging, move form
         If m_Dragging Then
-            ' Moves the form by the offset from the press point, both in the panel's coordinates,
-            ' as the panel or a label may report the move. A press at (10,5) with the mouse now at
-            ' (14,5) moves the panel 4 px right.
-            Dim ptMouse As Point = PointToClient(DirectCast(sender, Control).PointToScreen(e.Location))
+            ' Moves the form by the offset from the press point, both in the panel's coordinates.
+            ' The mouse is read where it is, as under Mono a move made before the panel's capture
+            ' takes hold comes to the panel in the pressed label's coordinates. A press at (10,5)
+            ' with the mouse now at (14,5) moves the panel 4 px right.
+            Dim ptMouse As Point = PointToClient(MousePosition)
             Location += New Size(ptMouse.X - m_DragStart.X, ptMouse.Y - m_DragStart.Y)
             Application.DoEvents()
         End If

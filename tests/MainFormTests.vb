@@ -28,9 +28,9 @@ Public Class MainFormTests
         Return CStr(Registry.CurrentUser.OpenSubKey($"Software\{MyTrademark}\{MyName}").GetValue(Name))
     End Function
 
-    Private Shared Sub Mouse(Target As Control, EventName As String, X As Integer, Y As Integer)
-        GetType(Control).GetMethod("OnMouse" & EventName, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(Target, {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
+    ''' <summary>Works the display's real mouse with xdotool; the panel sees it once events run.</summary>
+    Private Shared Sub Xdotool(Steps As String)
+        Process.Start("xdotool", Steps).WaitForExit()
     End Sub
 
     ''' <summary>Copies a native program to a new folder as Name.exe and returns its backslash path.</summary>
@@ -82,12 +82,15 @@ Public Class MainFormTests
         Dim Label As Control = frm.Controls("lblTarget0")
         ' Lets the new window's own pending events run before the drag begins
         Application.DoEvents()
-        Mouse(Label, "Down", 5, 5)
-        ' The panel takes the capture, so the moves come to it in its own coordinates
-        Mouse(frm, "Move", Label.Left + 25, Label.Top + 15)
-        Assert.Equal(New Point(120, 310), frm.Location)
-        Mouse(frm, "Move", Label.Left + 205, -5000)
-        Mouse(frm, "Up", Label.Left + 205, -5000)
+        ' The press and the first move come together, so the move is made before the panel's
+        ' capture takes hold, as in a quick drag; the next move comes after it
+        Dim Press As Point = Label.PointToScreen(New Point(5, 5))
+        Xdotool($"mousemove {Press.X} {Press.Y} mousedown 1 mousemove_relative 20 10")
+        Assert.True(WaitFor(Function() frm.Location = New Point(120, 310), 2), frm.Location.ToString)
+        Xdotool("mousemove_relative 10 10")
+        Assert.True(WaitFor(Function() frm.Location = New Point(130, 320), 2), frm.Location.ToString)
+        Xdotool("mousemove_relative 200 -1000 mouseup 1")
+        Assert.True(WaitFor(Function() Stored("DisplayPosition") = frm.Location.ToString, 2))
 
         Dim Place As Point = frm.Location
         Assert.Equal(Area.Top, Place.Y)
