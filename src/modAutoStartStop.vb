@@ -58,7 +58,7 @@ Friend Module modAutoStartStop
             ' bad one.
             StartStopList = New List(Of StartStopObject)
             If File.Exists(StartStopListFileName) Then
-                Dim SplashText() As String
+                Dim CSVFields() As String
                 Dim CSVLines() As String
                 CSVLines = File.ReadAllLines(StartStopListFileName)
                 ' An empty file makes CSVLines(0) throw, so the Catch returns False. The header
@@ -67,23 +67,23 @@ Friend Module modAutoStartStop
                     For LineLoop As Integer = 1 To CSVLines.Length - 1
                         If CSVLines(LineLoop).Length > 0 Then
                             ' Not a blank line
-                            SplashText = Split(CSVLines(LineLoop), ",") 'split the next CSV line
-                            TriggerProcessName = SplashText(0)
+                            CSVFields = Split(CSVLines(LineLoop), ",") 'split the next CSV line
+                            TriggerProcessName = CSVFields(0)
                             ' A line without a comma throws here, before the Select Case, so
                             ' ErrMsg gets the index error text rather than the format message.
-                            TargetExe = SplashText(1)
+                            TargetExe = CSVFields(1)
                             ' Missing flags default to starting with the trigger and not closing
                             ' with it. Five or more fields abort the whole load.
-                            Select Case SplashText.Length
+                            Select Case CSVFields.Length
                                 Case 2
                                     StartOnTrigger = True
                                     EndOnTrigger = False
                                 Case 3
-                                    StartOnTrigger = IsTrue(SplashText(2))
+                                    StartOnTrigger = IsTrue(CSVFields(2))
                                     EndOnTrigger = False
                                 Case 4
-                                    StartOnTrigger = IsTrue(SplashText(2))
-                                    EndOnTrigger = IsTrue(SplashText(3))
+                                    StartOnTrigger = IsTrue(CSVFields(2))
+                                    EndOnTrigger = IsTrue(CSVFields(3))
                                 Case Else
                                     'invalid setup file
                                     Throw New ApplicationException("Invalid setup file format!")
