@@ -33,7 +33,7 @@ Partial Class dlgEditStartStopList
         Me.btnSaveChanges = New System.Windows.Forms.Button()
         Me.btnDiscardChanges = New System.Windows.Forms.Button()
         Me.pnlEdit = New System.Windows.Forms.Panel()
-        Me.Label1 = New System.Windows.Forms.Label()
+        Me.lblClose = New System.Windows.Forms.Label()
         Me.btnCloseWithTrigger = New System.Windows.Forms.Button()
         Me.lblStart = New System.Windows.Forms.Label()
         Me.btnStartWithTrigger = New System.Windows.Forms.Button()
@@ -139,7 +139,7 @@ Partial Class dlgEditStartStopList
         'pnlEdit
         '
         Me.pnlEdit.BackColor = System.Drawing.Color.BlanchedAlmond
-        Me.pnlEdit.Controls.Add(Me.Label1)
+        Me.pnlEdit.Controls.Add(Me.lblClose)
         Me.pnlEdit.Controls.Add(Me.btnCloseWithTrigger)
         Me.pnlEdit.Controls.Add(Me.lblStart)
         Me.pnlEdit.Controls.Add(Me.btnStartWithTrigger)
@@ -155,14 +155,14 @@ Partial Class dlgEditStartStopList
         Me.pnlEdit.Size = New System.Drawing.Size(810, 212)
         Me.pnlEdit.TabIndex = 8
         '
-        'Label1
+        'lblClose
         '
-        Me.Label1.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label1.Location = New System.Drawing.Point(588, 34)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(201, 41)
-        Me.Label1.TabIndex = 15
-        Me.Label1.Text = "Close Target Program when Trigger Program Closes"
+        Me.lblClose.Font = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.lblClose.Location = New System.Drawing.Point(588, 34)
+        Me.lblClose.Name = "lblClose"
+        Me.lblClose.Size = New System.Drawing.Size(201, 41)
+        Me.lblClose.TabIndex = 15
+        Me.lblClose.Text = "Close Target Program when Trigger Program Closes"
         '
         'btnCloseWithTrigger
         '
@@ -316,7 +316,7 @@ Partial Class dlgEditStartStopList
     Friend WithEvents btnBrowse As Button
     Friend WithEvents pnlList As Panel
     Friend WithEvents tmrSetup As Timer
-    Friend WithEvents Label1 As Label
+    Friend WithEvents lblClose As Label
     Friend WithEvents btnCloseWithTrigger As Button
     Friend WithEvents lblStart As Label
     Friend WithEvents btnStartWithTrigger As Button
