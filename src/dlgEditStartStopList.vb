@@ -41,7 +41,7 @@ Public Class dlgEditStartStopList
 
     End Sub
 
-    Private Sub dlgStartStopList_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub dlgEditStartStopList_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         'FORCE THE USER TO EITHER CREATE A NEW LIST OR MAKE CHANGES TO AN EXISTING LIST
         DialogResult = DialogResult.None

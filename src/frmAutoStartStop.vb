@@ -25,7 +25,7 @@ Public Class frmAutoStartStop
     End Sub
 
 
-    Private Sub frmAutoStart_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmAutoStartStop_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim strError As String = ""
         Dim frmAbout As AboutDonate
         Dim frmSplash As SplashScreen
