@@ -172,8 +172,8 @@ Public Class dlgEditStartStopList
 
     ''' <summary>
     ''' The list box is sorted, so its index does not match the position in lclStartStopList. The
-    ''' pair is found by parsing its display text on " ▶ " and searching by value, which needs
-    ''' DisplayString to join trigger and target with exactly that separator.
+    ''' pair is found by parsing its display text on DISPLAY_STRING_DELIMITER and searching by
+    ''' value, which needs DisplayString to join trigger and target with exactly that separator.
     ''' </summary>
     Private Sub btnEdit_Click(sender As Object, e As EventArgs) Handles btnEdit.Click
 
@@ -181,7 +181,7 @@ Public Class dlgEditStartStopList
         FormatDisplay(True)
 
         'SPLIT THE LISTBOX STRING INTO TRIGGER AND TARGET
-        Dim Pair As String() = Split(lstStartStopList.SelectedItem.ToString, " ▶ ")
+        Dim Pair As String() = Split(lstStartStopList.SelectedItem.ToString, StartStopObject.DISPLAY_STRING_DELIMITER)
 
         'CREATE A TEMPORARY START/STOP PAIR
         Dim tmpObject As New StartStopObject(
@@ -298,7 +298,7 @@ Public Class dlgEditStartStopList
 
 
             'SPLIT THE LISTBOX STRING INTO TRIGGER AND TARGET
-            Dim Pair As String() = Split(lstStartStopList.SelectedItem.ToString, " ▶ ")
+            Dim Pair As String() = Split(lstStartStopList.SelectedItem.ToString, StartStopObject.DISPLAY_STRING_DELIMITER)
 
             'CREATE A TEMPORARY START/STOP PAIR
             Dim tmpObject As New StartStopObject(
@@ -459,7 +459,7 @@ Public Class dlgEditStartStopList
         Try
             'CREATE A NEW STRING LIST FOR THE .CSV FILE
             Dim StringList As New List(Of String)
-            StringList.Add("Trigger_Process_Name,Target_Program_Executable,Start_with_Trigger,Close_with_Trigger")
+            StringList.Add(FILE_HEADER)
             For Each Pair In _StartStopList
 
                 'DON'T SAVE IMPROPERLY FORMATED STARTSTOP OBJECTS
