@@ -154,7 +154,6 @@ Public Class StartStopObject
             ' (no dot, or dots in folder names alone) is returned unchanged as the process name.
             If InStrRev(strTemp, ".") > InStrRev(strTemp, "\") Then
                 ' strip out path
-                strTemp = TargetExecutable
                 ' Strips the folder, if any, and the extension from the last dot, because
                 ' GetProcessesByName wants a bare name. For "C:\Apps\tool.exe", InStrRev returns 8,
                 ' so Mid starts at 9 and gives "tool.exe". The last dot is at 5, so the first 4
@@ -191,13 +190,13 @@ Public Class StartStopObject
             If myProcesses.Length = 0 Then
                 ' Zero means no such process or a failed lookup. TriggerIsRunning and
                 ' TargetIsRunning rely on this.
-                Return New Integer
+                Return 0
             Else
                 ' With several instances running, only the first one's id is used.
                 Return myProcesses(0).Id
             End If
         Catch ex As Exception
-            Return New Integer
+            Return 0
         End Try
     End Function
 
