@@ -44,7 +44,7 @@ Partial Class frmAutoStartStop
         'mnuSystemTray
         '
         Me.mnuSystemTray.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuShowDisplay, Me.mnuAlwaysOnTop, Me.mnuSeparator1, Me.mnuEditList, Me.mnuHelp, Me.mnuAbout, Me.mnuSeparator2, Me.mnuExit})
-        Me.mnuSystemTray.Name = "mnuExit"
+        Me.mnuSystemTray.Name = "mnuSystemTray"
         Me.mnuSystemTray.Size = New System.Drawing.Size(185, 148)
         Me.mnuSystemTray.Text = "Exit"
         '
